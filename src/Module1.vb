@@ -48,9 +48,9 @@ Module Module1
 
                 Dim dirpath As String = pathfile
                 Dim path As String ' caminho truncado do arquivo original
-                ' Position of the last backslash. For "C:\a\notes.txt", i = 5, lname = 9 and path
-                ' = "C:\a\" (trailing backslash kept).
-                i = InStrRev(pathfile, "\") ' Acha o último separador de path.
+                ' Position of the last path separator. For "C:\a\notes.txt", i = 5, lname = 9 and path
+                ' = "C:\a\" (trailing separator kept).
+                i = InStrRev(pathfile, System.IO.Path.DirectorySeparatorChar) ' Acha o último separador de path.
                 lname = Len(pathfile) - i ' cálculo do tamanho proporcional do arquivo para rename tamanho = tamanho original.
                 path = Left(pathfile, i)
                 ' Se o nome do arquivo é muito pequeno gera nomes de arquivo com 8 caracteres
@@ -139,7 +139,7 @@ Module Module1
             Dim path As String ' caminho truncado da pasta original
             ' The recursive calls above overwrite the shared i and lname, so these must be
             ' computed after the recursion finishes, as here.
-            i = InStrRev(pathfile, "\")
+            i = InStrRev(pathfile, System.IO.Path.DirectorySeparatorChar)
             lname = Len(pathfile) - i
             path = Left(pathfile, i)
             ' Se o nome da pasta é muito pequeno gera nomes com 8 caracteres

@@ -108,6 +108,24 @@ Public Class ShredderTests
     End Sub
 
     <Fact>
+    Public Sub AFolderOnAnotherFilesystemIsShreddedInPlace()
+        Dim here As String = Directory.GetCurrentDirectory()
+        Dim work As String = Directory.CreateDirectory(Path.Combine(Path.GetTempPath(), "cwd" & Guid.NewGuid().ToString("N"))).FullName
+        Dim top As String = MakeTree("/dev/shm")
+        Try
+            Directory.SetCurrentDirectory(work)
+            My.MyProject.Forms.report.List.Items.Clear()
+            Assert.Equal({"SUCCESS"}, Shred(top))
+            Assert.False(Directory.Exists(top))
+            Assert.Empty(Directory.GetFileSystemEntries(work))
+        Finally
+            Directory.SetCurrentDirectory(here)
+            Directory.Delete(work, True)
+            If Directory.Exists(top) Then Directory.Delete(top, True)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub AFileThatCannotBeRenamedIsReportedAsAFailure()
         Dim locked As String = MakeTree(Path.GetTempPath())
         Dim stuck As String = Path.Combine(locked, "small.txt")
