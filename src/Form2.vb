@@ -8,7 +8,7 @@ Public Class Form2
 
     Private Sub Form2_DragDrop(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DragEventArgs) Handles MyBase.DragDrop
 
-        ' Each dropped path is listed as Add Folder and the start path list theirs.
+        ' Each dropped path is listed the way Add Folder and the start path list theirs.
         For Each dw As String In CType(e.Data.GetData(DataFormats.FileDrop), String())
             Form1.ListView1.Items.Add(dw)
             Form1.cekfile(dw)
