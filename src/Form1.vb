@@ -19,11 +19,6 @@ Public Class Form1
         ' so a non-empty Command() is treated as one path.
         If Command() <> "" Then
             SetAttr(Command(), vbNormal)
-            ' SetAttr above cleared every other attribute, so a folder now reads exactly as
-            ' Directory and this equality test matches it.
-            If GetAttr(Command()) = FileAttribute.Directory Then
-                Me.Listfolder.Items.Add(Command())
-            End If
             cekfile(Command())
             ListView1.Items.Add(Command())
         End If
@@ -35,7 +30,7 @@ Public Class Form1
 
     Sub cekfile(ByVal pathfile As String)
 
-        If GetAttr(pathfile) <> FileAttribute.Directory Then
+        If (GetAttr(pathfile) And FileAttribute.Directory) <> FileAttribute.Directory Then
             Listfile.Items.Add(pathfile)
         End If
 
@@ -43,7 +38,6 @@ Public Class Form1
             subfile(pathfile)
             Listfolder.Items.Add(pathfile)
             If System.IO.Directory.GetDirectories(pathfile).Length > 0 Then
-                subfile(pathfile)
                 subfolder(pathfile)
             End If
         End If

@@ -44,7 +44,7 @@ Public Class ShredderTests
     End Function
 
     Private Shared Function Listed(ByVal list As ListBox) As String()
-        Return list.Items.Cast(Of String)().Distinct().OrderBy(Function(p) p).ToArray()
+        Return list.Items.Cast(Of String)().OrderBy(Function(p) p).ToArray()
     End Function
 
     Private Shared Sub Chattr(ByVal change As String, ByVal folder As String)
@@ -68,6 +68,8 @@ Public Class ShredderTests
         Dim top As String = MakeTree(Path.GetTempPath())
         Try
             Raise(main.Clearb, "OnClick", EventArgs.Empty)
+            ' A read-only folder is still listed as a folder only.
+            File.SetAttributes(top, FileAttributes.ReadOnly)
             main.cekfile(top)
             Assert.Equal(Directory.GetFiles(top, "*", SearchOption.AllDirectories).OrderBy(Function(p) p), Listed(main.listfile))
             Assert.Equal({top, Path.Combine(top, "sub"), Path.Combine(top, "sub", "deeper")}, Listed(main.Listfolder))
