@@ -4,7 +4,7 @@
 ''' </summary>
 Module Module1
     ' Declaração de Variáveis Usadas no Sistema
-    Private i, b, x, y, z, lname, it As Integer
+    Private i, b, x As Integer, y, z As Long, lname, it As Integer
     ' ***********************************************************
     ' * Manipulação Principal de Arquivos *
     ' ***********************************************************
@@ -368,10 +368,10 @@ Module Module1
                 Next i
                 z = 0
                 ' Codigo alterado para impedir que uma grande sessão de escrita ocupasse toda a memória e interrompesse o processo.
-                For i = 0 To CLng(FileLen(pathfile))
+                For i = 0 To CLng(FileLen(pathfile)) - 1
                     If i > 0 Then
                         ' z holds the last tenth already shown, so the bar steps once each time i
-                        ' \ y grows. A 1,000-byte file steps at 100, 200 … 1,000.
+                        ' \ y grows. A 1,000-byte file steps at 100, 200 … 900.
                         If i \ y > z Then
                             loadform.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
                             Call System.Windows.Forms.Application.DoEvents() ' Continua o Processamento ( Não Congela a Interface )
@@ -391,7 +391,7 @@ Module Module1
                 For i = 0 To 5120000
                     buffer(i) = 255 ' adiciona o valor ao buffer
                 Next i
-                For i = 0 To CLng(FileLen(pathfile))
+                For i = 0 To CLng(FileLen(pathfile)) - 1
                     If i > 0 Then
                         If i \ y > z Then
                             loadform.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
@@ -409,7 +409,7 @@ Module Module1
                 ' Session 3
                 ' Copia valores random em todo arquivo
                 dados.NextBytes(buffer)
-                For i = 0 To CLng(FileLen(pathfile))
+                For i = 0 To CLng(FileLen(pathfile)) - 1
                     If i > 0 Then
                         If i \ y > z Then
                             loadform.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)

@@ -103,6 +103,8 @@ Public Class ShredderTests
     <Fact>
     Public Sub ShreddingRemovesEveryListedFileAndFolder()
         Dim top As String = MakeTree(Path.GetTempPath())
+        ' Exactly 5,120,000 bytes is the largest file written byte by byte.
+        File.WriteAllBytes(Path.Combine(top, "sub", "deeper", "exact.bin"), New Byte(5119999) {})
         My.MyProject.Forms.report.List.Items.Clear()
         Assert.Equal({"SUCCESS"}, Shred(top))
         Assert.False(Directory.Exists(top))
