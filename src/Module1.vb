@@ -36,17 +36,16 @@ Module Module1
             ' ***************************
             ' Processo de Preenchimento *
             ' ***************************
-            Call writer(pathfile) 'processo de escrita
-
-            ' Only the renaming and deletion are inside this Try. An exception from writer is not
-            ' caught here and reaches the caller with no report entry.
+            ' The writing, renaming and deletion are all inside this Try, so a failure in any of
+            ' them lists the file in the report.
+            Dim dirpath As String = pathfile
             Try
+                Call writer(pathfile) 'processo de escrita
 
                 ' ***************************
                 ' Processo de Trituração    *
                 ' ***************************
 
-                Dim dirpath As String = pathfile
                 Dim path As String ' caminho truncado do arquivo original
                 ' Position of the last path separator. For "C:\a\notes.txt", i = 5, lname = 9 and path
                 ' = "C:\a\" (trailing separator kept).
@@ -98,9 +97,8 @@ Module Module1
 
             Catch ex As Exception
 
-                ' Lists the original path, even though by now the file may carry one of the random
-                ' names.
-                report.List.Items.Add(pathfile)
+                ' Lists the path the file has now, which after a rename is one of the random names.
+                report.List.Items.Add(dirpath)
                 report.Refresh()
                 ' Any failure from Show is ignored, so the caller can go on to the next file.
                 Try

@@ -140,7 +140,13 @@ Public Class ShredderTests
             Assert.Equal({"Failure"}, Shred(stuck))
             Assert.Equal({stuck}, report.List.Items.Cast(Of String)())
             Assert.False(report.Button1.Enabled)
+            ' A file that can't be written is reported too.
+            Dim unwritable As String = Path.Combine(locked, "sub", "large.dat")
+            Chattr("+i", unwritable)
+            Assert.Equal({"Failure"}, Shred(unwritable))
+            Assert.Equal({stuck, unwritable}, report.List.Items.Cast(Of String)())
         Finally
+            Chattr("-i", Path.Combine(locked, "sub", "large.dat"))
             Chattr("-i", locked)
             report.Close()
             Directory.Delete(locked, True)
