@@ -135,7 +135,7 @@ Public Class Form1
         Dim rkS As RegistryKey
 
         ' The registered command passes the chosen item's path as %1.
-        Dim exefile As String = My.Application.Info.DirectoryPath & "\" & My.Application.Info.AssemblyName & ".exe %1"
+        Dim exefile As String = """" & My.Application.Info.DirectoryPath & "\" & My.Application.Info.AssemblyName & ".exe"" %1"
 
         ' Errors are skipped so that startup continues when HKEY_CLASSES_ROOT cannot be opened or
         ' written.
@@ -145,11 +145,15 @@ Public Class Form1
         rkS = rkmS.CreateSubKey("shell\SELRITOR Shredder\Command")
         rkS.SetValue("", exefile)
         rkmS.Flush()
+        rkS.Close()
+        rkmS.Close()
 
         rkm = Registry.ClassesRoot.OpenSubKey("Folder\shell", True)
         rk5 = rkm.CreateSubKey("SELRITOR Shredder\Command")
         rk5.SetValue("", exefile)
         rkm.Flush()
+        rk5.Close()
+        rkm.Close()
 
     End Sub
 
