@@ -133,6 +133,7 @@ Public Class ShredderTests
     Public Sub AFileThatCannotBeRenamedIsReportedAsAFailure()
         Dim locked As String = MakeTree(Path.GetTempPath())
         Dim stuck As String = Path.Combine(locked, "small.txt")
+        Dim unwritable As String = Path.Combine(locked, "sub", "large.dat")
         Dim report As report = My.MyProject.Forms.report
         report.List.Items.Clear()
         Chattr("+i", locked)
@@ -141,12 +142,11 @@ Public Class ShredderTests
             Assert.Equal({stuck}, report.List.Items.Cast(Of String)())
             Assert.False(report.Button1.Enabled)
             ' A file that can't be written is reported too.
-            Dim unwritable As String = Path.Combine(locked, "sub", "large.dat")
             Chattr("+i", unwritable)
             Assert.Equal({"Failure"}, Shred(unwritable))
             Assert.Equal({stuck, unwritable}, report.List.Items.Cast(Of String)())
         Finally
-            Chattr("-i", Path.Combine(locked, "sub", "large.dat"))
+            Chattr("-i", unwritable)
             Chattr("-i", locked)
             report.Close()
             Directory.Delete(locked, True)
