@@ -191,9 +191,6 @@ Module Module1
         Dim buffer(5120000) As Byte ' buffer de escrita de 5 Mb para agilizar o processo.
         Dim shredstream As System.IO.FileStream ' variável interna do sistema
         Dim dados As New Random() ' variável RND do sistema
-        ' This refers to the default Form1 instance, so loadform.pb and Form1.pb are the same
-        ' control.
-        Dim loadform As Form1 = Form1 ' loadform para uso de métodos do form1
 
         ' ************************************************
         ' loop principal de escrita ( 3 vezes )          *
@@ -233,7 +230,7 @@ Module Module1
                         For i = 0 To 5120000
                             z = z + 1
                             If z Mod y = 0 Then
-                                loadform.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
+                                Form1.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
                                 Call System.Windows.Forms.Application.DoEvents() ' Continua o Processamento ( Não Congela a Interface )
                             End If
                             shredstream.WriteByte(buffer(i)) ' Escreve 0000000 no arquivo de Mb em Mb
@@ -261,7 +258,7 @@ Module Module1
                         For i = 0 To 5120000
                             z = z + 1
                             If z Mod y = 0 Then
-                                loadform.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
+                                Form1.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
                                 Call System.Windows.Forms.Application.DoEvents() ' Continua o Processamento ( Não Congela a Interface )
                             End If
                             shredstream.WriteByte(buffer(i)) ' Escreve 11111111 no arquivo de Mb em Mb
@@ -285,7 +282,7 @@ Module Module1
                         For i = 0 To 5120000
                             z = z + 1
                             If z Mod y = 0 Then
-                                loadform.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
+                                Form1.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
                                 Call System.Windows.Forms.Application.DoEvents() ' Continua o Processamento ( Não Congela a Interface )
                             End If
                             shredstream.WriteByte(buffer(i)) ' Escreve valores Random no arquivo de Mb em Mb
@@ -309,7 +306,7 @@ Module Module1
                         For i = 0 To 5120000
                             z = z + 1
                             If z Mod y = 0 Then
-                                loadform.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
+                                Form1.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
                                 Call System.Windows.Forms.Application.DoEvents() ' Continua o Processamento ( Não Congela a Interface )
                             End If
                             shredstream.WriteByte(buffer(i)) ' Escreve 0000000 no arquivo de Mb em Mb
@@ -330,7 +327,7 @@ Module Module1
                         For i = 0 To 5120000
                             z = z + 1
                             If z Mod y = 0 Then
-                                loadform.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
+                                Form1.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
                                 Call System.Windows.Forms.Application.DoEvents() ' Continua o Processamento ( Não Congela a Interface )
                             End If
                             shredstream.WriteByte(buffer(i)) ' Escreve 1111111 no arquivo de Mb em Mb
@@ -349,7 +346,7 @@ Module Module1
                         For i = 0 To 5120000
                             z = z + 1
                             If z Mod y = 0 Then
-                                loadform.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
+                                Form1.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
                                 Call System.Windows.Forms.Application.DoEvents() ' Continua o Processamento ( Não Congela a Interface )
                             End If
                             shredstream.WriteByte(buffer(i)) ' Escreve valores Random no arquivo de Mb em Mb
@@ -371,7 +368,7 @@ Module Module1
                         ' z holds the last tenth already shown, so the bar steps once each time i
                         ' \ y grows. A 1,000-byte file steps at 100, 200 … 900.
                         If i \ y > z Then
-                            loadform.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
+                            Form1.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
                             Call System.Windows.Forms.Application.DoEvents() ' Continua o Processamento ( Não Congela a Interface )
                             z = i \ y
 
@@ -392,7 +389,7 @@ Module Module1
                 For i = 0 To CLng(FileLen(pathfile)) - 1
                     If i > 0 Then
                         If i \ y > z Then
-                            loadform.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
+                            Form1.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
                             Call System.Windows.Forms.Application.DoEvents() ' Continua o Processamento ( Não Congela a Interface )
                             z = i \ y
                         End If
@@ -410,7 +407,7 @@ Module Module1
                 For i = 0 To CLng(FileLen(pathfile)) - 1
                     If i > 0 Then
                         If i \ y > z Then
-                            loadform.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
+                            Form1.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
                             Call System.Windows.Forms.Application.DoEvents() ' Continua o Processamento ( Não Congela a Interface )
                             z = i \ y
                         End If
@@ -420,7 +417,7 @@ Module Module1
                 If FileLen(pathfile) < 100 Then
                     ' 100 must lie within the ProgressBar's Minimum and Maximum, or setting Value
                     ' throws.
-                    loadform.pb.Value = 100 ' Caso o arquivo tenha menos de 100 bytes o form1 fecha a barra de progresso.
+                    Form1.pb.Value = 100 ' Caso o arquivo tenha menos de 100 bytes o form1 fecha a barra de progresso.
                 End If
             End If
             shredstream.Flush() ' despeja o buffer do escritor
@@ -432,9 +429,7 @@ Module Module1
 
         '  Clean Memory
         buffer = Nothing
-        loadform.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
-        ' Clears only this local reference. The Form1 instance itself is untouched.
-        loadform = Nothing
+        Form1.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
 
     End Sub
 End Module
