@@ -239,7 +239,7 @@ Module Module1
                     Next x
                     ' Writes remainder + 1 bytes (indices 0 to remainder). The remainder is at
                     ' most 5,119,999, so the index stays inside the buffer.
-                    For i = 0 To CLng(FileLen(pathfile) Mod 5120000)
+                    For i = 0 To FileLen(pathfile) Mod 5120000
                         shredstream.WriteByte(buffer(i)) ' Escreve os kb restantes e flega a escrita no arquivo final [ Byte por Byte ]
                     Next i
                     shredstream.Flush() ' despeja o buffer
@@ -265,7 +265,7 @@ Module Module1
                         Next i
                         Call System.Threading.Thread.Sleep(10) ' segura o processo para o programa buscar mais memória para os processos.
                     Next x
-                    For i = 0 To CLng(FileLen(pathfile) Mod 5120000)
+                    For i = 0 To FileLen(pathfile) Mod 5120000
                         shredstream.WriteByte(buffer(i)) ' Escreve os kb restantes e flega a escrita no arquivo final [ Byte por Byte ]
                     Next i
                     shredstream.Flush() ' despeja o buffer
@@ -290,7 +290,7 @@ Module Module1
                         Call System.Threading.Thread.Sleep(10) ' segura o processo para o programa buscar mais memória para os processos.
                     Next x
                     dados.NextBytes(buffer) ' ultima alteração em chaves para um random
-                    For i = 0 To CLng(FileLen(pathfile) Mod 5120000)
+                    For i = 0 To FileLen(pathfile) Mod 5120000
                         shredstream.WriteByte(buffer(i)) ' Escreve os kb restantes e flega a escrita no arquivo final [ Byte por Byte ]
                     Next i
                 Else ' arquivos com tamanho exato de 5, 10 , 20 , 40 MB
@@ -363,7 +363,7 @@ Module Module1
                 Next i
                 z = 0
                 ' Codigo alterado para impedir que uma grande sessão de escrita ocupasse toda a memória e interrompesse o processo.
-                For i = 0 To CLng(FileLen(pathfile)) - 1
+                For i = 0 To FileLen(pathfile) - 1
                     If i > 0 Then
                         ' z holds the last tenth already shown, so the bar steps once each time i
                         ' \ y grows. A 1,000-byte file steps at 100, 200 … 900.
@@ -386,7 +386,7 @@ Module Module1
                 For i = 0 To 5120000
                     buffer(i) = 255 ' adiciona o valor ao buffer
                 Next i
-                For i = 0 To CLng(FileLen(pathfile)) - 1
+                For i = 0 To FileLen(pathfile) - 1
                     If i > 0 Then
                         If i \ y > z Then
                             Form1.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
@@ -404,7 +404,7 @@ Module Module1
                 ' Session 3
                 ' Copia valores random em todo arquivo
                 dados.NextBytes(buffer)
-                For i = 0 To CLng(FileLen(pathfile)) - 1
+                For i = 0 To FileLen(pathfile) - 1
                     If i > 0 Then
                         If i \ y > z Then
                             Form1.pb.PerformStep() ' barra de progresso do form1 ( prévia do nome do arquivo / distribuição de espaço no harddisk)
