@@ -10,25 +10,25 @@ Module Module1
     ' ***********************************************************
     Public Function shredf(ByVal pathfile As String)
         If System.IO.File.Exists(pathfile) Then
-            Dim randomFileLen As String ' tamanho aproximado do arquivo para o label2
+            Dim sizeText As String ' tamanho aproximado do arquivo para o label2
             ' Size text for the label only. For 2,500,000 bytes, 2500000 / 1024000 = 2.44140625,
             ' and Mid keeps the first five characters, "2.441".
             If FileLen(pathfile) < 1024 Then
-                randomFileLen = FileLen(pathfile) & " byte"
+                sizeText = FileLen(pathfile) & " byte"
             Else
                 If FileLen(pathfile) < 1024000 Then
                     ' The Kb figure divides by 1000 while the threshold is 1024000. For 500,000
                     ' bytes this shows "500".
-                    randomFileLen = Mid(CStr(FileLen(pathfile) / 1000), 1, 5) & " Kb"
+                    sizeText = Mid(CStr(FileLen(pathfile) / 1000), 1, 5) & " Kb"
                 Else
                     If FileLen(pathfile) < 1024000000 Then
-                        randomFileLen = Mid(CStr(FileLen(pathfile) / 1024000), 1, 5) & " Mb"
+                        sizeText = Mid(CStr(FileLen(pathfile) / 1024000), 1, 5) & " Mb"
                     Else
-                        randomFileLen = Mid(CStr(FileLen(pathfile) / 1024000000), 1, 5) & " Gb"
+                        sizeText = Mid(CStr(FileLen(pathfile) / 1024000000), 1, 5) & " Gb"
                     End If
                 End If
             End If
-            Form1.Label2.Text = "Shredding " & My.Computer.FileSystem.GetFileInfo(pathfile).Name & " ( " & randomFileLen & " )."
+            Form1.Label2.Text = "Shredding " & My.Computer.FileSystem.GetFileInfo(pathfile).Name & " ( " & sizeText & " )."
             ' Lets the label repaint before the long write in writer blocks the UI thread.
             Call System.Windows.Forms.Application.DoEvents()
 
