@@ -58,7 +58,7 @@ Module Module1
                 End If
 
                 ' variáveis de processo
-                Dim oldName As String
+                Dim newName As String
                 Dim ShortName As String
                 Dim chrs As String
                 Dim AllChars As String
@@ -75,14 +75,14 @@ Module Module1
                         chrs = Mid$(AllChars, CInt(Int(Rnd() * Len(AllChars)) + 1), 1)
                         ShortName = ShortName & chrs
                     Loop While Len(ShortName) < lname ' monta o short name até o tamanho adequado ( proporcional ao arquivo original para poder ser renomeado)
-                    oldName = path & ShortName
+                    newName = path & ShortName
                     ' Rename uses full paths, so the file stays in its folder. Any failure, such
                     ' as a name already in use, jumps to the Catch and lists the file.
-                    Rename(dirpath, oldName) ' renomeia 9 vezes o arquivo
+                    Rename(dirpath, newName) ' renomeia 9 vezes o arquivo
                     ' The next rename and the Kill must act on the latest name, not the original
                     ' one.
-                    dirpath = oldName
-                    oldName = ""
+                    dirpath = newName
+                    newName = ""
                 Next i
 
                 ' ******************************
@@ -146,7 +146,7 @@ Module Module1
             End If
 
             ' variáveis de processo
-            Dim oldName As String
+            Dim newName As String
             Dim ShortName As String
             Dim chrs As String
             Dim AllChars As String
@@ -161,10 +161,10 @@ Module Module1
                     chrs = Mid$(AllChars, CInt(Int(Rnd() * Len(AllChars)) + 1), 1)
                     ShortName = ShortName & chrs
                 Loop While Len(ShortName) < lname ' monta o short name até o tamanho adequado ( proporcional ao nome original para poder ser renomeado)
-                oldName = path & ShortName
-                Rename(dirpath, oldName) ' renomeia 9 vezes a pasta
-                dirpath = oldName
-                oldName = ""
+                newName = path & ShortName
+                Rename(dirpath, newName) ' renomeia 9 vezes a pasta
+                dirpath = newName
+                newName = ""
             Next i
 
             ' Deleta a pasta
