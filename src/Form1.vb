@@ -130,7 +130,7 @@ Public Class Form1
     Private Sub contmenu()
 
         Dim rkm As RegistryKey
-        Dim rk5 As RegistryKey
+        Dim rk As RegistryKey
         Dim rkmS As RegistryKey
         Dim rkS As RegistryKey
 
@@ -149,10 +149,10 @@ Public Class Form1
         rkmS.Close()
 
         rkm = Registry.ClassesRoot.OpenSubKey("Folder\shell", True)
-        rk5 = rkm.CreateSubKey("SELRITOR Shredder\Command")
-        rk5.SetValue("", exefile)
+        rk = rkm.CreateSubKey("SELRITOR Shredder\Command")
+        rk.SetValue("", exefile)
         rkm.Flush()
-        rk5.Close()
+        rk.Close()
         rkm.Close()
 
     End Sub
