@@ -73,8 +73,8 @@ Public Class Form1
 
     Sub shredder()
 
-        Dim nA As Integer
-        Dim NB As Integer
+        Dim fileNumber As Integer
+        Dim folderNumber As Integer
         report.Button1.Enabled = False
 
         Application.DoEvents()
@@ -87,8 +87,8 @@ Public Class Form1
                 ' me_unload. The DoEvents below lets that click run between files. Cancelling
                 ' leaves listfile and Listfolder filled.
                 If Label2.Text = "Please Wait, Cancelling..." Then Exit Sub
-                nA = nA + 1
-                Label1.Text = "Shredding : " & CStr(nA) & " of " & CStr(listfile.Items.Count) & " Files \ " & CStr(Me.Listfolder.Items.Count) & " Folders."
+                fileNumber = fileNumber + 1
+                Label1.Text = "Shredding : " & CStr(fileNumber) & " of " & CStr(listfile.Items.Count) & " Files \ " & CStr(Me.Listfolder.Items.Count) & " Folders."
                 .Text = Label1.Text
                 shredf(f1)
                 Application.DoEvents()
@@ -102,10 +102,10 @@ Public Class Form1
             For Each f As String In Listfolder.Items
 
                 shredfolder(f)
-                NB = NB + 1
+                folderNumber = folderNumber + 1
                 ' listfile was cleared above, so the file count here is always 0, e.g. "Shredding
                 ' : 0 Files \ 2 of 5 Folders."
-                Label1.Text = "Shredding : " & CStr(Me.listfile.Items.Count) & " Files \ " & CStr(NB) & " of " & CStr(Listfolder.Items.Count) & " Folders."
+                Label1.Text = "Shredding : " & CStr(Me.listfile.Items.Count) & " Files \ " & CStr(folderNumber) & " of " & CStr(Listfolder.Items.Count) & " Folders."
                 .Text = Label1.Text
 
             Next
