@@ -43,9 +43,13 @@ Public Class ShredderTests
         Return titles
     End Function
 
-    Private Shared Function Listed(ByVal list As ListBox) As String()
-        Return list.Items.Cast(Of String)().OrderBy(Function(p) p).ToArray()
-    End Function
+    ' Checks that Form1 lists every file of MakeTree's tree and the loose files, and the tree's
+    ' folders as folders only, each once.
+    Private Shared Sub AssertTreeListed(ByVal top As String, ByVal ParamArray loose As String())
+        Dim main As Form1 = My.MyProject.Forms.Form1
+        Assert.Equal(Directory.GetFiles(top, "*", SearchOption.AllDirectories).Concat(loose).OrderBy(Function(p) p), main.listfile.Items.Cast(Of String)().OrderBy(Function(p) p))
+        Assert.Equal({top, Path.Combine(top, "sub"), Path.Combine(top, "sub", "deeper")}, main.Listfolder.Items.Cast(Of String)().OrderBy(Function(p) p))
+    End Sub
 
     Private Shared Sub Chattr(ByVal change As String, ByVal folder As String)
         Using run As Process = Process.Start(New ProcessStartInfo("chattr", change & " " & folder) With {.UseShellExecute = False})
@@ -71,8 +75,7 @@ Public Class ShredderTests
             ' A read-only folder is still listed as a folder only.
             File.SetAttributes(top, FileAttributes.ReadOnly)
             main.cekfile(top)
-            Assert.Equal(Directory.GetFiles(top, "*", SearchOption.AllDirectories).OrderBy(Function(p) p), Listed(main.listfile))
-            Assert.Equal({top, Path.Combine(top, "sub"), Path.Combine(top, "sub", "deeper")}, Listed(main.Listfolder))
+            AssertTreeListed(top)
         Finally
             Directory.Delete(top, True)
         End Try
@@ -163,8 +166,7 @@ Public Class ShredderTests
             Dim drop As New DataObject(DataFormats.FileDrop, New String() {top, lone})
             Raise(My.MyProject.Forms.Form2, "OnDragDrop", New DragEventArgs(drop, 0, 0, 0, DragDropEffects.Copy, DragDropEffects.Copy))
             Assert.Equal({top, lone}, main.ListView1.Items.Cast(Of ListViewItem)().Select(Function(item) item.Text))
-            Assert.Equal(Directory.GetFiles(top, "*", SearchOption.AllDirectories).Concat({lone}).OrderBy(Function(p) p), Listed(main.listfile))
-            Assert.Equal({top, Path.Combine(top, "sub"), Path.Combine(top, "sub", "deeper")}, Listed(main.Listfolder))
+            AssertTreeListed(top, lone)
         Finally
             Directory.Delete(top, True)
             File.Delete(lone)
